@@ -90,6 +90,8 @@ Module modMp3Split
         ' Progress arrives as increments. Values at or above Maximum (100 by default) are not
         ' assigned, since the bar would throw above it.
         If (_Progress < fProgress.ProgressFile.Maximum) Then fProgress.ProgressFile.Value = CInt(_Progress)
+        ' Pumps messages so the bars repaint and a Cancel click can set CancelFlag.
+        Application.DoEvents()
     End Sub
 
     Private _Progress As Double
@@ -98,11 +100,11 @@ Module modMp3Split
         fProgress.ProgressFile.Value = 0
         _Progress = 0
 
-        Dim p As Integer = InStrRev(Filename, "\")
-        Dim outputPath As String
+        Dim p As Integer = InStrRev(Filename, IO.Path.DirectorySeparatorChar)
+        Dim outputPath As String = fMain.txtDestination.Text
 
-        ' Pieces go beside the source file.
-        If p > 0 Then
+        ' Pieces go beside the source file when the check box is ticked, else to the destination.
+        If p > 0 And fMain.chkDestination.Checked Then
             outputPath = Left(Filename, p - 1)
         End If
 
@@ -192,6 +194,7 @@ Module modMp3Split
 
                     fProgress.ProgressBatch.Value = BatchCount
                     fProgress.lblQueue.Text = "File " & BatchCount & " of " & iTotalFiles
+                    fProgress.lblFilename.Text = IO.Path.GetFileName(Files(ii))
 
 
                     'split here
@@ -218,6 +221,7 @@ Module modMp3Split
 
                 ' Pumps messages so the grid redraws and a Cancel click can set CancelFlag.
                 Application.DoEvents()
+                If CancelFlag Then Exit For
 
             End If
         Next
