@@ -18,13 +18,13 @@ Public Class SplitMerge
 
         Dim strBase As String = IO.Path.Combine(OutputPath, IO.Path.GetFileNameWithoutExtension(FileName))
         Dim strExtension As String = IO.Path.GetExtension(FileName)
-        Dim bytBuffer(ChunkSize - 1) As Byte
         Dim intPiece As Integer = 0
 
         Using objSource As New IO.FileStream(FileName, IO.FileMode.Open, IO.FileAccess.Read)
             Dim lngTotal As Long = objSource.Length
+            Dim bytBuffer(CInt(Math.Min(ChunkSize, lngTotal)) - 1) As Byte
             Do While objSource.Position < lngTotal
-                Dim intRead As Integer = objSource.Read(bytBuffer, 0, ChunkSize)
+                Dim intRead As Integer = objSource.Read(bytBuffer, 0, bytBuffer.Length)
                 intPiece = intPiece + 1
                 Using objPiece As New IO.FileStream(strBase & "_" & intPiece & strExtension, IO.FileMode.Create)
                     objPiece.Write(bytBuffer, 0, intRead)

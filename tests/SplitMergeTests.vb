@@ -25,4 +25,17 @@ Public Class SplitMergeTests
         Assert.False(File.Exists(Path.Combine(strFolder, "song.mp3")))
     End Sub
 
+    <Fact>
+    Public Sub AFileSmallerThanAChunkGivesOnePiece()
+        Dim strFolder As String = NewFolder()
+        File.WriteAllBytes(Path.Combine(strFolder, "short.mp3"), {1, 2, 3})
+        Dim objSplit As New SplitMerge
+        objSplit.ChunkSize = Integer.MaxValue
+        objSplit.FileName = Path.Combine(strFolder, "short.mp3")
+        objSplit.OutputPath = strFolder
+        objSplit.SplitFile()
+        Assert.Equal({1, 2, 3}, File.ReadAllBytes(Path.Combine(strFolder, "short_1.mp3")).Select(Function(b) CInt(b)))
+        Assert.True(File.Exists(Path.Combine(strFolder, "short.mp3")))
+    End Sub
+
 End Class
