@@ -28,36 +28,46 @@ Namespace Jalratia.Multimedia.MP3
             End Get
             Set(ByVal Value As String)
                 m_strFilename = Value
-                Dim bytData() As Byte = System.IO.File.ReadAllBytes(Value)
-                m_lngFilesize = bytData.Length
                 m_intBitrate = 0
 
-                ' An ID3v2 tag at the start holds its size in 4 bytes of 7 bits each, after a
-                ' 10 byte header, and is followed by a 10 byte footer when flag bit 4 is set.
-                Dim i As Integer = 0
-                If bytData.Length >= 10 AndAlso bytData(0) = &H49 AndAlso bytData(1) = &H44 AndAlso bytData(2) = &H33 Then
-                    i = 10 + (CInt(bytData(6) And &H7F) << 21) + (CInt(bytData(7) And &H7F) << 14) + (CInt(bytData(8) And &H7F) << 7) + (bytData(9) And &H7F)
-                    If (bytData(5) And &H10) <> 0 Then i = i + 10
-                End If
+                Using objFile As New System.IO.FileStream(Value, System.IO.FileMode.Open, System.IO.FileAccess.Read)
+                    m_lngFilesize = objFile.Length
 
-                ' A frame header: 11 sync bits, version (0 = 2.5, 1 reserved, 2 = 2, 3 = 1), layer
-                ' (1 = III, 2 = II, 3 = I, 0 reserved), protection bit, then bitrate index (0 free
-                ' and 15 bad) and sample rate index (3 reserved).
-                Do While i + 3 < bytData.Length
-                    Dim intVersion As Integer = (bytData(i + 1) >> 3) And 3
-                    Dim intLayer As Integer = (bytData(i + 1) >> 1) And 3
-                    Dim intIndex As Integer = bytData(i + 2) >> 4
-                    If bytData(i) = &HFF AndAlso (bytData(i + 1) And &HE0) = &HE0 AndAlso intVersion <> 1 AndAlso intLayer <> 0 _
-                        AndAlso intIndex > 0 AndAlso intIndex < 15 AndAlso ((bytData(i + 2) >> 2) And 3) <> 3 Then
-                        If intVersion = 3 Then
-                            m_intBitrate = m_intBitrates(3 - intLayer)(intIndex - 1)
-                        Else
-                            m_intBitrate = m_intBitrates(If(intLayer = 3, 3, 4))(intIndex - 1)
-                        End If
-                        Exit Do
+                    ' An ID3v2 tag at the start holds its size in 4 bytes of 7 bits each, after a
+                    ' 10 byte header, and is followed by a 10 byte footer when flag bit 4 is set.
+                    Dim bytTag(9) As Byte
+                    If objFile.Read(bytTag, 0, 10) = 10 AndAlso bytTag(0) = &H49 AndAlso bytTag(1) = &H44 AndAlso bytTag(2) = &H33 Then
+                        objFile.Position = 10 + (CInt(bytTag(6) And &H7F) << 21) + (CInt(bytTag(7) And &H7F) << 14) + (CInt(bytTag(8) And &H7F) << 7) + (bytTag(9) And &H7F)
+                        If (bytTag(5) And &H10) <> 0 Then objFile.Position = objFile.Position + 10
+                    Else
+                        objFile.Position = 0
                     End If
-                    i = i + 1
-                Loop
+
+                    ' A frame header: 11 sync bits, version (0 = 2.5, 1 reserved, 2 = 2, 3 = 1), layer
+                    ' (1 = III, 2 = II, 3 = I, 0 reserved), protection bit, then bitrate index (0 free
+                    ' and 15 bad) and sample rate index (3 reserved). The last 4 bytes read are kept.
+                    Dim bytData(3) As Byte
+                    Dim intCount As Integer = 0
+                    Dim intByte As Integer = objFile.ReadByte()
+                    Do While intByte >= 0
+                        Array.Copy(bytData, 1, bytData, 0, 3)
+                        bytData(3) = CByte(intByte)
+                        intCount = intCount + 1
+                        Dim intVersion As Integer = (bytData(1) >> 3) And 3
+                        Dim intLayer As Integer = (bytData(1) >> 1) And 3
+                        Dim intIndex As Integer = bytData(2) >> 4
+                        If intCount >= 4 AndAlso bytData(0) = &HFF AndAlso (bytData(1) And &HE0) = &HE0 AndAlso intVersion <> 1 AndAlso intLayer <> 0 _
+                            AndAlso intIndex > 0 AndAlso intIndex < 15 AndAlso ((bytData(2) >> 2) And 3) <> 3 Then
+                            If intVersion = 3 Then
+                                m_intBitrate = m_intBitrates(3 - intLayer)(intIndex - 1)
+                            Else
+                                m_intBitrate = m_intBitrates(If(intLayer = 3, 3, 4))(intIndex - 1)
+                            End If
+                            Exit Do
+                        End If
+                        intByte = objFile.ReadByte()
+                    Loop
+                End Using
             End Set
         End Property
 
