@@ -117,8 +117,8 @@ Public Class frmMain
 
         ' Add file to box
         If System.IO.File.Exists(FileName) Then
-            ' Only files must contain ".mp3" in the name; folders are queued without this check.
-            If InStr(1, FileName.Trim, ".mp3") = 0 Then
+            ' Only files must contain ".mp3" in the name, in any case; folders are queued without this check.
+            If InStr(1, FileName.Trim, ".mp3", CompareMethod.Text) = 0 Then
                 Beep()
                 Exit Sub
             End If
@@ -154,7 +154,7 @@ Public Class frmMain
         Dim objBrowse As New OpenFileDialog
         Dim x As Integer
 
-        objBrowse.InitialDirectory = Environment.SpecialFolder.Desktop
+        objBrowse.InitialDirectory = Environment.GetFolderPath(Environment.SpecialFolder.Desktop)
         objBrowse.Filter = "All MP3s (*.mp3)|*.mp3"
         objBrowse.Multiselect = True
         objBrowse.ShowDialog()

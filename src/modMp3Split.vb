@@ -50,7 +50,8 @@ Module modMp3Split
         Try
 
             Dim di As New IO.DirectoryInfo(dir)
-            Dim aryFi As IO.FileInfo() = di.GetFiles("*.mp3")
+            ' The extension is matched in any case; Mono's "*.mp3" pattern would miss SONG.MP3.
+            Dim aryFi As IO.FileInfo() = Array.FindAll(di.GetFiles(), Function(fi) String.Compare(fi.Extension, ".mp3", True) = 0)
 
             Dim intI As Integer
             For intI = 0 To aryFi.Length - 1
@@ -208,6 +209,9 @@ Module modMp3Split
                     BatchCount = BatchCount + 1
 
                 Next
+
+                ' A cancelled entry with files left to split stays in the grid.
+                If CancelFlag And ii < FileCount Then Exit For
 
                 'next remove reg folder from UI
                 For iii = 0 To fMain.gridFiles.Items.Count - 1

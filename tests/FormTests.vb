@@ -63,14 +63,15 @@ Public Class FormTests
     End Sub
 
     <Fact>
-    Public Sub DropQueuesOnlyExistingNewMp3sAndFolders()
+    Public Sub DropQueuesOnlyExistingNewMp3sInAnyCaseAndFolders()
         OnMain(Sub()
             Dim strFolder As String = NewFolder()
             Dim strSong As String = NewMp3(strFolder, "song.mp3")
+            Dim strUpper As String = NewMp3(strFolder, "LOUD.MP3")
             File.WriteAllText(Path.Combine(strFolder, "notes.txt"), "x")
-            Drop(strSong, strFolder, Path.Combine(strFolder, "notes.txt"), Path.Combine(strFolder, "missing.mp3"), strSong)
+            Drop(strSong, strFolder, Path.Combine(strFolder, "notes.txt"), Path.Combine(strFolder, "missing.mp3"), strSong, strUpper)
 
-            Assert.Equal({strSong, strFolder}, Queue())
+            Assert.Equal({strSong, strFolder, strUpper}, Queue())
             Assert.True(fMain.cmdGo.Enabled)
             Assert.True(fMain.cmdRemove.Enabled)
             Assert.False(fMain.lblMessage.Visible)
@@ -115,6 +116,7 @@ Public Class FormTests
             Directory.CreateDirectory(Path.Combine(strAlbum, "cd2"))
             Dim strSong As String = NewMp3(strFolder, "song.mp3")
             NewMp3(strAlbum, "one.mp3")
+            NewMp3(strAlbum, "LOUD.MP3")
             NewMp3(Path.Combine(strAlbum, "cd2"), "two.mp3")
             Dim strOut As String = fMain.txtDestination.Text
             Drop(strSong, strAlbum)
@@ -128,7 +130,8 @@ Public Class FormTests
                 Assert.Equal(CLng(MinuteSize), New FileInfo(Path.Combine(strOut, strName & "_1.mp3")).Length)
                 Assert.Equal(CLng(FileSize - MinuteSize), New FileInfo(Path.Combine(strOut, strName & "_2.mp3")).Length)
             Next
-            Assert.Equal(6, Directory.GetFiles(strOut).Length)
+            Assert.True(File.Exists(Path.Combine(strOut, "LOUD_2.MP3")))
+            Assert.Equal(8, Directory.GetFiles(strOut).Length)
             fProgress.cmdOK.PerformClick()
             Assert.False(fProgress.Visible)
 
@@ -156,7 +159,7 @@ Public Class FormTests
     End Sub
 
     <Fact>
-    Public Sub CancelStopsAfterTheFileBeingSplit()
+    Public Sub CancelStopsAfterTheFileBeingSplitAndKeepsWhatIsLeft()
         OnMain(Sub()
             Dim strFolder As String = NewFolder()
             Dim strAlbum As String = Path.Combine(strFolder, "album")
@@ -178,7 +181,7 @@ Public Class FormTests
 
             Assert.Equal("Splitting Aborted", fProgress.Text)
             Assert.Equal(4, Directory.GetFiles(strAlbum).Length)
-            Assert.Equal({strSong}, Queue())
+            Assert.Equal({strAlbum, strSong}, Queue())
             Assert.False(File.Exists(Path.Combine(strFolder, "song_1.mp3")))
         End Sub)
     End Sub

@@ -36,7 +36,8 @@ Public Class ID3v1TagTests
         Assert.Equal("Blues", objTag.GetGenreString(0))
         Assert.Equal("Rock", objTag.GetGenreString(17))
         Assert.Equal("Synthpop", objTag.GetGenreString(146))
-        Assert.Throws(Of IndexOutOfRangeException)(Function() objTag.GetGenreString(147))
+        Assert.Equal("", objTag.GetGenreString(147))
+        Assert.Equal("", objTag.GetGenreString(255))
     End Sub
 
 End Class

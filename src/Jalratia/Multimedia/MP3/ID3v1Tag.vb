@@ -146,7 +146,7 @@ Namespace Jalratia.Multimedia.MP3
         End Property
 
         ''' <summary>
-        ''' This has no range check. A value above 146 is stored, but GetGenreString fails on it.
+        ''' This has no range check. A value above 146 is stored, and GetGenreString gives it no name.
         ''' </summary>
         Public Property Genre() As Byte
             Get
@@ -309,8 +309,8 @@ Namespace Jalratia.Multimedia.MP3
             strGenreStrings(145) = "JPop"
             strGenreStrings(146) = "Synthpop"
 
-            ' Callers must pass 0 to 146. Any higher byte is past the end of the array and raises
-            ' IndexOutOfRangeException, because there is no fallback name.
+            ' A byte above 146 (255 is the usual "no genre") has no name.
+            If bytGenre > UBound(strGenreStrings) Then Return ""
             Return strGenreStrings(bytGenre)
         End Function
 
