@@ -86,7 +86,7 @@ Module modMp3Split
         End Try
     End Sub
 
-    Private Sub _FileSplitMerge_UpdateProgress(ByVal Progress As Double) Handles FileSplitMerge.UpdateProgress
+    Private Sub FileSplitMerge_UpdateProgress(ByVal Progress As Double) Handles FileSplitMerge.UpdateProgress
         _Progress = _Progress + Progress
         ' Progress arrives as increments. Values at or above Maximum (100 by default) are not
         ' assigned, since the bar would throw above it.
