@@ -8,7 +8,6 @@ Module modMp3Split
     Public CancelFlag As Boolean
     Public IsDir As Boolean
 
-    'New
     Public mp3 As New MP3Info
 
     Private WithEvents FileSplitMerge As New SplitMerge
@@ -109,7 +108,6 @@ Module modMp3Split
             outputPath = Left(Filename, p - 1)
         End If
 
-        'New
         mp3.Filename = Filename
         ' A zero bitrate skips only this file; the queue continues.
         If mp3.Bitrate = 0 Then
@@ -160,7 +158,7 @@ Module modMp3Split
         fProgress.ProgressBatch.Value = 1
         fProgress.ProgressBatch.Minimum = 0
 
-        'first total all the files by plovering thru the ListView
+        'first total all the files by looping through the ListView
         Dim BatchCount As Integer = 1
         Dim iTotalFiles As Integer = 0
 
