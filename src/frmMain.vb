@@ -124,9 +124,7 @@ Public Class frmMain
             End If
         End If
 
-        Dim NewItem As ListViewItem
-
-        NewItem = fMain.gridFiles.Items.Add(FileName, FileType)
+        fMain.gridFiles.Items.Add(FileName, FileType)
 
         Application.DoEvents()
 
@@ -262,10 +260,7 @@ Public Class frmMain
         Else
             Dim x As Integer
             For x = 1 To System.Environment.GetCommandLineArgs().Length() - 1
-                Dim strArgument As String
-                strArgument = System.Environment.GetCommandLineArgs().GetValue(x)
-
-                AddFile(strArgument)
+                AddFile(System.Environment.GetCommandLineArgs()(x))
             Next
         End If
 
