@@ -234,8 +234,7 @@ Module modMp3Split
         Else
             fProgress.Text = "Splitting Complete"
             fProgress.ProgressBatch.Value = fProgress.ProgressBatch.Maximum
-            ' Assumes ProgressFile keeps its default Maximum of 100.
-            fProgress.ProgressFile.Value = 100
+            fProgress.ProgressFile.Value = fProgress.ProgressFile.Maximum
 
         End If
         fProgress.cmdCancel.Enabled = False
